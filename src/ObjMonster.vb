@@ -1,0 +1,46 @@
+Partial Public Class ObjMonster
+    Inherits InstanceBase
+
+    Public Overrides Sub StepEvent()
+        For Depth As Integer = 0 To frmMain.GmSystem.ObjectList.GetUpperBound(0)
+            If Not IsNothing(frmMain.GmSystem.ObjectList(Depth)) Then
+                Dim Index As Integer = 0
+                While Index < frmMain.GmSystem.ObjectList(Depth).Count
+                    Dim Instance As InstanceBase = CType(frmMain.GmSystem.ObjectList(Depth)(Index), InstanceBase)
+                    If Instance.ObjIndex = GmObject.ObjectIndex.ObjCharacter Then
+                        Dim X As Integer = Me.Position.X
+                        Dim W As Integer = Me.Position.X + Me.Image.Images(Me.ImageIndex).Width
+                        Dim X2 As Integer
+                        Dim W2 As Integer
+                        ' The strike reaches half the sprite width on the facing side of
+                        ' CenterPosition. With width 64 and centre 200, it covers 200–232 facing
+                        ' right and 168–200 facing left.
+                        If Instance.ImageXSize = 1 Then
+                            X2 = Instance.CenterPosition.X
+                            W2 = CInt(Instance.CenterPosition.X + (Instance.Image.Images(Instance.ImageIndex).Width / 2))
+                        Else
+                            X2 = CInt(Instance.CenterPosition.X - (Instance.Image.Images(Instance.ImageIndex).Width / 2))
+                            W2 = Instance.CenterPosition.X
+                        End If
+
+                        If Instance.Attack AndAlso Me.IntersectLine(X, W, X2, W2) Then
+                            frmMain.GmSystem.InstanceDestroy(Me.Index, Me.Depth)
+                            ' Attack is cleared, so one strike removes at most one monster.
+                            Instance.Attack = False
+                        End If
+                    End If
+                    Index += 1
+                End While
+            End If
+        Next
+
+        ' A monster is off screen once its left edge passes the form width or its right edge is
+        ' left of 0.
+        If Me.Position.X > frmMain.Width Or Me.Position.X + Me.Image.Images(Me.ImageIndex).Width < 0 Then
+            ' Index and Depth here are this instance's own fields, because the loop variables are
+            ' out of scope.
+            frmMain.GmSystem.InstanceDestroy(Index, Depth)
+        End If
+    End Sub
+
+End Class
