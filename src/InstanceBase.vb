@@ -44,6 +44,29 @@ Partial Public Class InstanceBase
     End Sub
 
 
+    ''' <summary>
+    ''' Moves Position by Speed towards Direction, keeps CenterPosition at the centre of the current
+    ''' frame, then runs the instance's own step.
+    ''' </summary>
+    Public Sub GMStepEvent(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Position.X += LengthdirX(Me.Speed, Me.Direction)
+        Me.Position.Y += LengthdirY(Me.Speed, Me.Direction)
+        Me.CenterPosition = New Point(Me.Position.X + Me.Image.ImageSize.Width \ 2, Me.Position.Y + Me.Image.ImageSize.Height \ 2)
+        StepEvent()
+    End Sub
+    ''' <summary>
+    ''' Shows the next frame; after the last one it goes back to frame 0 and the animation has ended.
+    ''' </summary>
+    Public Sub ImgEvent(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Me.ImageIndex < Me.Image.Images.Count - 1 Then
+            Me.ImageIndex += 1
+        Else
+            Me.ImageIndex = 0
+            AnimationEndEvent()
+        End If
+    End Sub
+
+
     Public Function LengthdirX(ByVal Len As Integer, ByVal Dir As Integer) As Integer
         Return CInt(Len * Math.Cos(Dir * Math.PI / 180))
     End Function

@@ -1,6 +1,11 @@
 Partial Public Class ObjCharacter
     Inherits InstanceBase
 
+    Public Sub New(ByVal ObjIndex As GmObject.ObjectIndex, ByVal Index As Integer, ByVal Position As Point, ByVal Depth As Byte)
+        MyBase.New(ObjIndex, Index, Position, Depth)
+        Me.Image = frmMain.imglstCharBasic
+    End Sub
+
     ''' <summary>
     ''' When the attack animation ends, the idle sprites come back and the strike can no longer hit.
     ''' </summary>

@@ -1,6 +1,22 @@
 Partial Public Class ObjMonster
     Inherits InstanceBase
 
+    ''' <summary>
+    ''' A monster takes one of the five monster sprites at random and walks towards the far edge: one
+    ''' made on the left half walks right, one made on the right half walks left.
+    ''' </summary>
+    Public Sub New(ByVal ObjIndex As GmObject.ObjectIndex, ByVal Index As Integer, ByVal Position As Point, ByVal Depth As Byte)
+        MyBase.New(ObjIndex, Index, Position, Depth)
+        Dim Images() As ImageList = {frmMain.imgMonster1, frmMain.imgMonster2, frmMain.imgMonster3, frmMain.imgMonster4, frmMain.imgMonster5}
+        Me.Image = Images(CInt(Int(Rnd() * Images.Length)))
+        Me.Speed = 2
+        If Position.X < frmMain.Width / 2 Then
+            Me.Direction = 0
+        Else
+            Me.Direction = 180
+        End If
+    End Sub
+
     Public Overrides Sub StepEvent()
         For Depth As Integer = 0 To frmMain.GmSystem.ObjectList.GetUpperBound(0)
             If Not IsNothing(frmMain.GmSystem.ObjectList(Depth)) Then
