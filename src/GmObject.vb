@@ -44,10 +44,11 @@ Public Class GmObject
             If Not IsNothing(ObjectList(Depth)) Then
                 For Index As Integer = 0 To ObjectList(Depth).Count - 1
                     With CType(ObjectList(Depth).Item(Index), InstanceBase)
+                        Dim Frame As Image = .Image.Images(.ImageIndex)
                         ' An ImageXSize or ImageYSize of -1 mirrors the sprite on that axis. The
                         ' flip is done on a clone, so the ImageList entry is not changed.
                         If .ImageXSize = -1 Or .ImageYSize = -1 Then 'Ha tükröző képet csinálunk, a kép körüli fekete keret elkerüléséért
-                            Dim tempImage As Image = .Image.Images(.ImageIndex).Clone
+                            Dim tempImage As Image = Frame.Clone
                             If .ImageXSize = -1 Then
                                 tempImage.RotateFlip(RotateFlipType.RotateNoneFlipX)
                             End If
@@ -55,9 +56,11 @@ Public Class GmObject
                                 tempImage.RotateFlip(RotateFlipType.RotateNoneFlipY)
                             End If
                             BufferGraphic.DrawImage(tempImage, .Position)
+                            tempImage.Dispose()
                         Else
-                            BufferGraphic.DrawImage(.Image.Images(.ImageIndex), .Position)
+                            BufferGraphic.DrawImage(Frame, .Position)
                         End If
+                        Frame.Dispose()
                     End With
                 Next
             End If
@@ -65,6 +68,7 @@ Public Class GmObject
         ' The whole frame is copied to the panel in one call, so sprites are not drawn to the
         ' screen one by one.
         GUI.DrawImage(GUIBuffer, New Point(0, 0))
+        BufferGraphic.Dispose()
     End Sub
 
     Public Sub InstanceCreate(ByVal ObjIndex As ObjectIndex, ByVal Position As Point, ByVal Depth As Byte)
