@@ -43,6 +43,7 @@ Partial Public Class ObjMonster
                             frmMain.GmSystem.InstanceDestroy(Me.Index, Me.Depth)
                             ' Attack is cleared, so one strike removes at most one monster.
                             Instance.Attack = False
+                            Exit Sub
                         End If
                     End If
                     Index += 1
