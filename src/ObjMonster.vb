@@ -25,7 +25,7 @@ Partial Public Class ObjMonster
                     Dim Instance As InstanceBase = CType(frmMain.GmSystem.ObjectList(Depth)(Index), InstanceBase)
                     If Instance.ObjIndex = GmObject.ObjectIndex.ObjCharacter Then
                         Dim X As Integer = Me.Position.X
-                        Dim W As Integer = Me.Position.X + Me.Image.Images(Me.ImageIndex).Width
+                        Dim W As Integer = Me.Position.X + Me.Image.ImageSize.Width
                         Dim X2 As Integer
                         Dim W2 As Integer
                         ' The strike reaches half the sprite width on the facing side of
@@ -33,9 +33,9 @@ Partial Public Class ObjMonster
                         ' right and 168–200 facing left.
                         If Instance.ImageXSize = 1 Then
                             X2 = Instance.CenterPosition.X
-                            W2 = CInt(Instance.CenterPosition.X + (Instance.Image.Images(Instance.ImageIndex).Width / 2))
+                            W2 = CInt(Instance.CenterPosition.X + (Instance.Image.ImageSize.Width / 2))
                         Else
-                            X2 = CInt(Instance.CenterPosition.X - (Instance.Image.Images(Instance.ImageIndex).Width / 2))
+                            X2 = CInt(Instance.CenterPosition.X - (Instance.Image.ImageSize.Width / 2))
                             W2 = Instance.CenterPosition.X
                         End If
 
@@ -53,7 +53,7 @@ Partial Public Class ObjMonster
 
         ' A monster is off screen once its left edge passes the form width or its right edge is
         ' left of 0.
-        If Me.Position.X > frmMain.Width Or Me.Position.X + Me.Image.Images(Me.ImageIndex).Width < 0 Then
+        If Me.Position.X > frmMain.Width Or Me.Position.X + Me.Image.ImageSize.Width < 0 Then
             ' Index and Depth here are this instance's own fields, because the loop variables are
             ' out of scope.
             frmMain.GmSystem.InstanceDestroy(Index, Depth)
