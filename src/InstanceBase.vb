@@ -1,4 +1,4 @@
-Partial Public Class InstanceBase
+Public Class InstanceBase
 
     Public ObjIndex As GmObject.ObjectIndex
     Public Index As Integer

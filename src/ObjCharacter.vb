@@ -1,4 +1,4 @@
-Partial Public Class ObjCharacter
+Public Class ObjCharacter
     Inherits InstanceBase
 
     Public Sub New(ByVal ObjIndex As GmObject.ObjectIndex, ByVal Index As Integer, ByVal Position As Point, ByVal Depth As Byte)

@@ -1,4 +1,4 @@
-Partial Public Class ObjMonster
+Public Class ObjMonster
     Inherits InstanceBase
 
     ''' <summary>
