@@ -45,14 +45,14 @@ Public Class GmObject
                 For Index As Integer = 0 To ObjectList(Depth).Count - 1
                     With CType(ObjectList(Depth).Item(Index), InstanceBase)
                         Dim Frame As Image = .Image.Images(.ImageIndex)
-                        ' An ImageXSize or ImageYSize of -1 mirrors the sprite on that axis. The
+                        ' An ImageXScale or ImageYScale of -1 mirrors the sprite on that axis. The
                         ' flip is done on a clone, so the ImageList entry is not changed.
-                        If .ImageXSize = -1 Or .ImageYSize = -1 Then 'Ha tükröző képet csinálunk, a kép körüli fekete keret elkerüléséért
+                        If .ImageXScale = -1 Or .ImageYScale = -1 Then 'Ha tükröző képet csinálunk, a kép körüli fekete keret elkerüléséért
                             Dim tempImage As Image = Frame.Clone
-                            If .ImageXSize = -1 Then
+                            If .ImageXScale = -1 Then
                                 tempImage.RotateFlip(RotateFlipType.RotateNoneFlipX)
                             End If
-                            If .ImageYSize = -1 Then
+                            If .ImageYScale = -1 Then
                                 tempImage.RotateFlip(RotateFlipType.RotateNoneFlipY)
                             End If
                             BufferGraphic.DrawImage(tempImage, .Position)

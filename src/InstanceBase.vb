@@ -12,8 +12,8 @@ Public Class InstanceBase
     ''' <summary>
     ''' 1 draws the sprite normally and -1 draws it mirrored on that axis.
     ''' </summary>
-    Public ImageXSize As Integer = 1
-    Public ImageYSize As Integer = 1
+    Public ImageXScale As Integer = 1
+    Public ImageYScale As Integer = 1
 
     Public Speed As Integer
     Public Direction As Integer

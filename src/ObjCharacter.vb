@@ -20,12 +20,12 @@ Public Class ObjCharacter
             ' click right of that edge faces right; otherwise the fighter is mirrored to face
             ' left.
             If e.X > Me.Position.X Then
-                ImageXSize = 1
+                ImageXScale = 1
                 Me.Image = frmMain.imglstCharAttack
                 Me.ImageIndex = 0
                 Me.Attack = True
             Else
-                ImageXSize = -1
+                ImageXScale = -1
                 Me.Image = frmMain.imglstCharAttack
                 Me.ImageIndex = 0
                 Me.Attack = True

@@ -31,7 +31,7 @@ Public Class ObjMonster
                         ' The strike reaches half the sprite width on the facing side of
                         ' CenterPosition. With width 64 and centre 200, it covers 200–232 facing
                         ' right and 168–200 facing left.
-                        If Instance.ImageXSize = 1 Then
+                        If Instance.ImageXScale = 1 Then
                             X2 = Instance.CenterPosition.X
                             W2 = CInt(Instance.CenterPosition.X + (Instance.Image.ImageSize.Width / 2))
                         Else

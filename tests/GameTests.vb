@@ -50,7 +50,7 @@ Public Class GameTests
         For Each Side As Integer In {1, -1}
             Fighter.ImgEvent(Nothing, EventArgs.Empty)
             Click(Form, MouseButtons.Left, 194 + Side * 50)
-            Assert.Equal(Side, Fighter.ImageXSize)
+            Assert.Equal(Side, Fighter.ImageXScale)
             Assert.Same(Form.imglstCharAttack, Fighter.Image)
             Assert.Equal(0, Fighter.ImageIndex)
             Assert.True(Fighter.Attack)
@@ -70,7 +70,7 @@ Public Class GameTests
         Dim Form As frmMain = StartGame()
         Dim Fighter As InstanceBase = Instances(Form)(0)
         Click(Form, MouseButtons.Right, 10)
-        Assert.Equal(1, Fighter.ImageXSize)
+        Assert.Equal(1, Fighter.ImageXScale)
         Assert.Same(Form.imglstCharBasic, Fighter.Image)
         Assert.False(Fighter.Attack)
     End Sub
